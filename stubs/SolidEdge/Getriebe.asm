@@ -1,0 +1,10 @@
+Gehaeuse.par
+Schrauben\M8x30.par
+Antrieb.asm
+  Welle.par
+  Schrauben\M6x20.par
+  Lager.asm
+    Lagerring.par
+    Schrauben\M4x10.par
+Deckel.par
+Schrauben\M8x30.par
