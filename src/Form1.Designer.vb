@@ -31,6 +31,7 @@ Partial Class Form1
         Me.Label4 = New System.Windows.Forms.Label()
         Me.cbAddToSelection = New System.Windows.Forms.CheckBox()
         Me.bSelect = New System.Windows.Forms.Button()
+        Me.bInvert = New System.Windows.Forms.Button()
         Me.bShowAll = New System.Windows.Forms.Button()
         Me.bHideAll = New System.Windows.Forms.Button()
         Me.tbStdPartFolderName = New System.Windows.Forms.TextBox()
@@ -54,7 +55,7 @@ Partial Class Form1
         Me.Label2.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.Label2.AutoSize = True
         Me.Label2.ForeColor = System.Drawing.SystemColors.ControlDark
-        Me.Label2.Location = New System.Drawing.Point(62, 290)
+        Me.Label2.Location = New System.Drawing.Point(62, 319)
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(103, 13)
         Me.Label2.TabIndex = 6
@@ -68,6 +69,7 @@ Partial Class Form1
         Me.TabPage4.Controls.Add(Me.Label4)
         Me.TabPage4.Controls.Add(Me.cbAddToSelection)
         Me.TabPage4.Controls.Add(Me.bSelect)
+        Me.TabPage4.Controls.Add(Me.bInvert)
         Me.TabPage4.Controls.Add(Me.bShowAll)
         Me.TabPage4.Controls.Add(Me.bHideAll)
         Me.TabPage4.Controls.Add(Me.tbStdPartFolderName)
@@ -75,7 +77,7 @@ Partial Class Form1
         Me.TabPage4.Location = New System.Drawing.Point(4, 22)
         Me.TabPage4.Name = "TabPage4"
         Me.TabPage4.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPage4.Size = New System.Drawing.Size(153, 256)
+        Me.TabPage4.Size = New System.Drawing.Size(153, 285)
         Me.TabPage4.TabIndex = 1
         Me.TabPage4.Text = "Ein-/Ausblenden"
         Me.TabPage4.UseVisualStyleBackColor = True
@@ -144,6 +146,17 @@ Partial Class Form1
         Me.bSelect.Text = "Teile Selektieren"
         Me.bSelect.UseVisualStyleBackColor = False
         '
+        'bInvert
+        '
+        Me.bInvert.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.bInvert.Location = New System.Drawing.Point(5, 251)
+        Me.bInvert.Name = "bInvert"
+        Me.bInvert.Size = New System.Drawing.Size(141, 23)
+        Me.bInvert.TabIndex = 31
+        Me.bInvert.Text = "Auswahl umkehren"
+        Me.bInvert.UseVisualStyleBackColor = True
+        '
         'bShowAll
         '
         Me.bShowAll.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
@@ -199,7 +212,7 @@ Partial Class Form1
         Me.TabPage3.Location = New System.Drawing.Point(4, 22)
         Me.TabPage3.Name = "TabPage3"
         Me.TabPage3.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPage3.Size = New System.Drawing.Size(153, 256)
+        Me.TabPage3.Size = New System.Drawing.Size(153, 285)
         Me.TabPage3.TabIndex = 0
         Me.TabPage3.Text = "Merken"
         Me.TabPage3.UseVisualStyleBackColor = True
@@ -220,7 +233,7 @@ Partial Class Form1
         '
         Me.cbAdd.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.cbAdd.AutoSize = True
-        Me.cbAdd.Location = New System.Drawing.Point(9, 175)
+        Me.cbAdd.Location = New System.Drawing.Point(9, 204)
         Me.cbAdd.Name = "cbAdd"
         Me.cbAdd.Size = New System.Drawing.Size(138, 17)
         Me.cbAdd.TabIndex = 7
@@ -232,7 +245,7 @@ Partial Class Form1
         Me.bSelDelete.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.bSelDelete.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer))
-        Me.bSelDelete.Location = New System.Drawing.Point(9, 227)
+        Me.bSelDelete.Location = New System.Drawing.Point(9, 256)
         Me.bSelDelete.Name = "bSelDelete"
         Me.bSelDelete.Size = New System.Drawing.Size(138, 23)
         Me.bSelDelete.TabIndex = 8
@@ -265,7 +278,7 @@ Partial Class Form1
         Me.ListBox1.FormattingEnabled = True
         Me.ListBox1.Location = New System.Drawing.Point(9, 61)
         Me.ListBox1.Name = "ListBox1"
-        Me.ListBox1.Size = New System.Drawing.Size(138, 108)
+        Me.ListBox1.Size = New System.Drawing.Size(138, 137)
         Me.ListBox1.TabIndex = 2
         '
         'bLoadSel
@@ -273,7 +286,7 @@ Partial Class Form1
         Me.bLoadSel.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.bLoadSel.BackColor = System.Drawing.Color.FromArgb(CType(CType(200, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer))
-        Me.bLoadSel.Location = New System.Drawing.Point(9, 198)
+        Me.bLoadSel.Location = New System.Drawing.Point(9, 227)
         Me.bLoadSel.Name = "bLoadSel"
         Me.bLoadSel.Size = New System.Drawing.Size(138, 23)
         Me.bLoadSel.TabIndex = 1
@@ -290,7 +303,7 @@ Partial Class Form1
         Me.TabControl2.Location = New System.Drawing.Point(4, 5)
         Me.TabControl2.Name = "TabControl2"
         Me.TabControl2.SelectedIndex = 0
-        Me.TabControl2.Size = New System.Drawing.Size(161, 282)
+        Me.TabControl2.Size = New System.Drawing.Size(161, 311)
         Me.TabControl2.TabIndex = 9
         '
         'Form1
@@ -298,13 +311,13 @@ Partial Class Form1
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.SystemColors.ActiveBorder
-        Me.ClientSize = New System.Drawing.Size(171, 309)
+        Me.ClientSize = New System.Drawing.Size(171, 338)
         Me.Controls.Add(Me.TabControl2)
         Me.Controls.Add(Me.Label2)
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MaximizeBox = False
         Me.MinimizeBox = False
-        Me.MinimumSize = New System.Drawing.Size(179, 336)
+        Me.MinimumSize = New System.Drawing.Size(179, 365)
         Me.Name = "Form1"
         Me.Opacity = 0.8R
         Me.Text = "SE SelectionManager"
@@ -335,6 +348,7 @@ Partial Class Form1
     Friend WithEvents Label4 As Label
     Friend WithEvents cbAddToSelection As CheckBox
     Friend WithEvents bSelect As Button
+    Friend WithEvents bInvert As Button
     Friend WithEvents bShowAll As Button
     Friend WithEvents bHideAll As Button
     Friend WithEvents tbStdPartFolderName As TextBox

@@ -99,7 +99,7 @@ Public Class Form1
         Catch ex As Exception
         End Try
     End Sub
-    Private Sub bInvert_Click(sender As Object, e As EventArgs)
+    Private Sub bInvert_Click(sender As Object, e As EventArgs) Handles bInvert.Click
         MySE.ActiveSelectSet.SuspendDisplay()
         Dim tmpset As New List(Of Object)
         For iC As Integer = 1 To MySE.ActiveSelectSet.Count

@@ -218,4 +218,13 @@ Unter.asm
         Assert.Equal("", Names(form, Function(o) Not o.Visible))
         form.Close()
     End Sub
+
+    <Fact>
+    Public Sub InvertSelectsWhatWasNotSelected()
+        Dim form As Form1 = Open()
+        form.MySE.ActiveSelectSet.Add(Find(form, "Welle.par"))
+        form.bInvert.PerformClick()
+        Assert.Equal("Schrauben\M8.par Unter.asm", Selected(form))
+        form.Close()
+    End Sub
 End Class
