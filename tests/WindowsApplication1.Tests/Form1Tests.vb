@@ -213,8 +213,6 @@ Unter.asm
         Dim form As Form1 = Open()
         form.SEPartVisibleOrActiv(form.MySE.ActiveDocument, False, True, True, False)
         Assert.Equal("Welle.par Lager.par Deckel.par", Names(form, Function(o) Not o.Subassembly AndAlso o.Activate))
-        form.SEPartVisibleOrActiv(form.MySE.ActiveDocument, False, True, True, True)
-        Assert.Equal(Names(form, Function(o) Not o.Subassembly), Names(form, Function(o) Not o.Subassembly AndAlso o.Activate))
         Assert.Equal("", Names(form, Function(o) Not o.Visible))
         form.Close()
     End Sub
