@@ -2,8 +2,9 @@
 ' src/Form1.vb uses, so that the program runs without it. The running Solid Edge is the one named
 ' by the environment variable SE_ACTIVE_DOCUMENT: the path of its open assembly, a text file with
 ' one occurrence a line (its file name); two more spaces of indentation put a line inside the
-' subassembly (a name ending in .asm) above it. Whenever the screen would be redrawn, the assembly
-' is written to standard output, one line an occurrence.
+' subassembly (a name ending in .asm) above it. A path ending in .par opens a part instead.
+' Whenever the screen would be redrawn, the assembly is written to standard output, one line an
+' occurrence.
 
 ''' <summary>Stands in for Visual Basic's GetObject, which always throws under Mono when the path is
 ''' left out; Visual Basic finds this module before Microsoft.VisualBasic.</summary>
@@ -20,6 +21,7 @@ End Module
 Namespace SolidEdgeConst
     Public Enum DocumentTypeConstants
         igAssemblyDocument
+        igPartDocument
     End Enum
 End Namespace
 
@@ -30,9 +32,14 @@ Namespace SolidEdgeFramework
 
     Public Class Application
         Private ReadOnly document As SolidEdgeAssembly.AssemblyDocument
+        Private ReadOnly part As SolidEdgePart.PartDocument
         Private updating As Boolean = True
 
         Public Sub New(documentPath As String)
+            If documentPath.EndsWith(".par", StringComparison.OrdinalIgnoreCase) Then
+                part = New SolidEdgePart.PartDocument With {.SelectSet = New SelectSet(Me, Nothing)}
+                Return
+            End If
             Dim opened As New SolidEdgeAssembly.AssemblyDocument()
             Dim parents As New List(Of SolidEdgeAssembly.AssemblyDocument) From {opened}
             Try
@@ -51,8 +58,10 @@ Namespace SolidEdgeFramework
             document = opened
         End Sub
 
-        Public ReadOnly Property ActiveDocument As SolidEdgeAssembly.AssemblyDocument
+        ''' <summary>The open assembly or part.</summary>
+        Public ReadOnly Property ActiveDocument As Object
             Get
+                If part IsNot Nothing Then Return part
                 If document Is Nothing Then Throw New InvalidOperationException("No document is open.")
                 Return document
             End Get
@@ -83,9 +92,9 @@ Namespace SolidEdgeFramework
         End Property
 
         ''' <summary>33071 shows every occurrence at every level, 33072 hides every one; other
-        ''' commands, such as sePartSelectCommand, change nothing here.</summary>
+        ''' commands, such as sePartSelectCommand, and any command in a part change nothing here.</summary>
         Public Sub StartCommand(command As SolidEdgeCommandConstants)
-            If command = 33071 OrElse command = 33072 Then SetVisible(ActiveDocument.Occurrences, command = 33071)
+            If part Is Nothing AndAlso command = 33071 OrElse command = 33072 Then SetVisible(ActiveDocument.Occurrences, command = 33071)
         End Sub
 
         Private Sub SetVisible(occurrences As List(Of SolidEdgeAssembly.Occurrence), visible As Boolean)
@@ -95,10 +104,10 @@ Namespace SolidEdgeFramework
             Next
         End Sub
 
-        ''' <summary>The screen: the open assembly, one line an occurrence.</summary>
+        ''' <summary>The screen: the open assembly, if any, one line an occurrence.</summary>
         Friend Sub Draw()
             Console.WriteLine("Solid Edge:")
-            Draw(ActiveDocument.Occurrences, "  ")
+            If document IsNot Nothing Then Draw(document.Occurrences, "  ")
             Console.Out.Flush()
         End Sub
 
@@ -212,5 +221,13 @@ Namespace SolidEdgeAssembly
                 Return Me
             End Get
         End Property
+    End Class
+End Namespace
+
+Namespace SolidEdgePart
+    ''' <summary>An open part: it has no occurrences.</summary>
+    Public Class PartDocument
+        Public Property SelectSet As SolidEdgeFramework.SelectSet
+        Public ReadOnly Property Type As SolidEdgeConst.DocumentTypeConstants = SolidEdgeConst.DocumentTypeConstants.igPartDocument
     End Class
 End Namespace
