@@ -227,7 +227,7 @@ ErrorMessage:
         MySE.StartCommand(33072)
         EndDo()
     End Sub
-    Public Function SEPartSelect(Assy As SolidEdgeAssembly.AssemblyDocument, SearchString As String) As Boolean
+    Public Function SEPartSelect(Assy As Object, SearchString As String) As Boolean
         Try
             SEPartSelect = True
             MySE.ActiveSelectSet.SuspendDisplay()

@@ -55,6 +55,21 @@ Unter.asm
         RemoveHandler System.Windows.Forms.Application.Idle, shown
     End Sub
 
+    ''' <summary>Runs act, closing each message box that it shows; tells whether it showed one.</summary>
+    Private Shared Function ShowsMessage(act As Action) As Boolean
+        Dim shown As Boolean = False
+        Dim answer As EventHandler = Sub(sender, e)
+                                         For Each box As Form In System.Windows.Forms.Application.OpenForms.Cast(Of Form).Where(Function(f) TypeOf f IsNot Form1).ToList()
+                                             shown = True
+                                             box.Close()
+                                         Next
+                                     End Sub
+        AddHandler System.Windows.Forms.Application.Idle, answer
+        act()
+        RemoveHandler System.Windows.Forms.Application.Idle, answer
+        Return shown
+    End Function
+
     <Fact>
     Public Sub StartOpensForm1ConnectedWhereItWasLastClosed()
         WindowsApplication1.My.Settings.Top = 40
@@ -155,6 +170,11 @@ Unter.asm
         form.tbStdPartFolderName.Text = ""
         form.bSelect.PerformClick()
         Assert.Equal(Names(form, Function(o) Not o.Subassembly), Selected(form))
+        ' With a part, not an assembly, open, the error is shown and Solid Edge is given back.
+        form.MySE = New SolidEdgeFramework.Application("Welle.par")
+        Assert.True(ShowsMessage(Sub() form.bSelect.PerformClick()))
+        Assert.True(form.MySE.ScreenUpdating)
+        Assert.True(form.MySE.Interactive)
         form.Close()
     End Sub
 
