@@ -281,7 +281,8 @@ ErrorMessage:
         End Try
     End Sub
     Sub EndDo()
-        ' Reads ActiveDocument, so it throws when no document is open.
+        ' Errors are ignored, so closing still ends when no document is open or Solid Edge has exited.
+        On Error Resume Next
         If MySE.ActiveDocument.Type = SolidEdgeConst.DocumentTypeConstants.igAssemblyDocument Then
             MySE.ActiveDocument.UpdatePathfinder(4)
         End If

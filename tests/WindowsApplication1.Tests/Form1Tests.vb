@@ -104,6 +104,15 @@ Unter.asm
         WindowsApplication1.My.Settings.Reload()
         Assert.Equal(60, WindowsApplication1.My.Settings.Top)
         Assert.Equal(70, WindowsApplication1.My.Settings.Left)
+        ' With no document left open in Solid Edge, closing still gives it back and ends.
+        Dim emptied As Form1 = Open()
+        solidEdge = New SolidEdgeFramework.Application(IO.Path.GetRandomFileName())
+        emptied.MySE = solidEdge
+        emptied.StartDo()
+        emptied.Close()
+        Assert.True(emptied.IsDisposed)
+        Assert.True(solidEdge.ScreenUpdating)
+        Assert.True(solidEdge.Interactive)
     End Sub
 
     <Fact>
