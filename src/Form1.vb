@@ -42,8 +42,10 @@ Public Class Form1
 
     Private Sub bLoadSel_Click(sender As Object, e As EventArgs) Handles bLoadSel.Click
         If IsNothing(ListBox1.SelectedItem) Then Exit Sub
-        Dim ASMdoc As SolidEdgeAssembly.AssemblyDocument = MySE.ActiveDocument
+        Dim ASMdoc As SolidEdgeAssembly.AssemblyDocument = Nothing
         Try
+            ' A part, not an assembly, fails this cast here, so its message is shown below.
+            ASMdoc = MySE.ActiveDocument
             ' Unchecked replaces the current selection; checked adds the saved parts to it.
             If cbAdd.Checked = False Then
                 ASMdoc.SelectSet.RemoveAll()
@@ -59,7 +61,7 @@ Public Class Form1
         Finally
             ' Finally runs after success or failure, so Pathfinder, display and the select command
             ' are restored either way.
-            ASMdoc.UpdatePathfinder(SolidEdgeAssembly.AssemblyPathfinderUpdateConstants.seResume)
+            If ASMdoc IsNot Nothing Then ASMdoc.UpdatePathfinder(SolidEdgeAssembly.AssemblyPathfinderUpdateConstants.seResume)
             MySE.ActiveSelectSet.ResumeDisplay()
             MySE.StartCommand(SolidEdgeFramework.SolidEdgeCommandConstants.sePartSelectCommand)
         End Try
