@@ -31,13 +31,13 @@ Public Class Form1
         Dim name As String = tName.Text
         If name = "" Then name = "Auswahl"
 
-        ' The key must be unique: Dictionary.Add throws when the same name and part count are
-        ' saved twice within the same second of Now.
+        ' The same name and part count saved twice within the same second of Now give the same key:
+        ' the later selection replaces the earlier one under its single list entry.
         Dim selKey As String = name + " ( " + sel2Merk.Count.ToString + " Teile - " + CStr(Now) + " )"
         ' The stored objects are the live select set entries of this session, not copies of their
         ' state.
-        SelDir.Add(selKey, sel2Merk)
-        ListBox1.Items.Add(selKey)
+        SelDir(selKey) = sel2Merk
+        If Not ListBox1.Items.Contains(selKey) Then ListBox1.Items.Add(selKey)
     End Sub
 
     Private Sub bLoadSel_Click(sender As Object, e As EventArgs) Handles bLoadSel.Click
@@ -97,6 +97,7 @@ Public Class Form1
 
     Private Sub bSelDelete_Click(sender As Object, e As EventArgs) Handles bSelDelete.Click
         Try
+            SelDir.Remove(ListBox1.SelectedItem.ToString)
             ListBox1.Items.Remove(ListBox1.SelectedItem)
         Catch ex As Exception
         End Try
