@@ -92,9 +92,9 @@ Namespace SolidEdgeFramework
         End Property
 
         ''' <summary>33071 shows every occurrence at every level, 33072 hides every one; other
-        ''' commands, such as sePartSelectCommand, and any command in a part change nothing here.</summary>
+        ''' commands, such as sePartSelectCommand, change nothing here.</summary>
         Public Sub StartCommand(command As SolidEdgeCommandConstants)
-            If part Is Nothing AndAlso command = 33071 OrElse command = 33072 Then SetVisible(ActiveDocument.Occurrences, command = 33071)
+            If command = 33071 OrElse command = 33072 Then SetVisible(ActiveDocument.Occurrences, command = 33071)
         End Sub
 
         Private Sub SetVisible(occurrences As List(Of SolidEdgeAssembly.Occurrence), visible As Boolean)
