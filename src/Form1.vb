@@ -132,7 +132,8 @@ Public Class Form1
         EndDo()
     End Sub
     Function SEPartVisibleOrActiv(Part As Object, Optional Visible As Boolean = True, Optional VisibleTrue As Boolean = True, Optional Activ As Boolean = True, Optional ActivTrue As Boolean = True, Optional VisibleShow As Boolean = True)
-        ' Any error ends the whole walk; occurrences after the failing one keep their state.
+        ' Any error ends the whole walk with a message; occurrences after the failing one keep
+        ' their state.
         On Error GoTo ErrorMessage
 
         For Each PartOcc In Part.Occurrences
@@ -161,8 +162,10 @@ Public Class Form1
                 End If
             End If
         Next
+        Exit Function
 
 ErrorMessage:
+        MsgBox("Unbehandelter Fehler: " + Err.Description)
         On Error Resume Next
     End Function
     Function SEPartVisibleSubOcc(Part As Object, Optional Visible As Boolean = True, Optional VisibleTrue As Boolean = True, Optional VisibleShow As Boolean = True)
@@ -184,8 +187,10 @@ ErrorMessage:
                 End If
             End If
         Next
+        Exit Function
 
 ErrorMessage:
+        MsgBox("Unbehandelter Fehler: " + Err.Description)
         On Error Resume Next
     End Function
     Function SEPartActivSubOcc(Part As Object, Optional Activ As Boolean = True, Optional ActivTrue As Boolean = True)
@@ -202,8 +207,10 @@ ErrorMessage:
                 End If
             End If
         Next
+        Exit Function
 
 ErrorMessage:
+        MsgBox("Unbehandelter Fehler: " + Err.Description)
         On Error Resume Next
     End Function
 
