@@ -294,7 +294,7 @@ ErrorMessage:
         ' Errors are ignored, so closing still ends when no document is open or Solid Edge has exited.
         On Error Resume Next
         If MySE.ActiveDocument.Type = SolidEdgeConst.DocumentTypeConstants.igAssemblyDocument Then
-            MySE.ActiveDocument.UpdatePathfinder(4)
+            MySE.ActiveDocument.UpdatePathfinder(SolidEdgeAssembly.AssemblyPathfinderUpdateConstants.seResume)
         End If
         MySE.Application.ScreenUpdating = True
         MySE.Interactive = True
