@@ -52,7 +52,7 @@ Public Class Form1
             End If
             MySE.ActiveSelectSet.SuspendDisplay()
 
-            Dim POccs As List(Of Object) = CType(SelDir(ListBox1.SelectedItem.ToString), List(Of Object))
+            Dim POccs As List(Of Object) = SelDir(ListBox1.SelectedItem.ToString)
             For Each POcc As Object In POccs
                 MySE.ActiveSelectSet.Add(POcc)
             Next
@@ -71,7 +71,7 @@ Public Class Form1
             ' GetObject with no path attaches to an already running Solid Edge and throws if none
             ' runs; reading ActiveDocument then throws when no file is open, so both cases end
             ' here.
-            MySE = DirectCast(GetObject(, "Solidedge.Application"), SolidEdgeFramework.Application)
+            MySE = GetObject(, "Solidedge.Application")
             Dim SEdoc As Object = MySE.ActiveDocument
         Catch ex As Exception
             MsgBox("Solid Edge nicht gestartet oder keine Datei geladen! Daher wird dieses Macro beendet.", , Me.Text)
