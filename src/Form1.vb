@@ -131,12 +131,12 @@ Public Class Form1
         SEPartVisibleOrActiv(MySE.ActiveDocument, True, True, False, True, True)
         EndDo()
     End Sub
-    Function SEPartVisibleOrActiv(Part As Object, Optional Visible As Boolean = True, Optional VisibleTrue As Boolean = True, Optional Activ As Boolean = True, Optional ActivTrue As Boolean = True, Optional VisibleShow As Boolean = True)
+    Function SEPartVisibleOrActiv(Assy As Object, Optional Visible As Boolean = True, Optional VisibleTrue As Boolean = True, Optional Activ As Boolean = True, Optional ActivTrue As Boolean = True, Optional VisibleShow As Boolean = True)
         ' Any error ends the whole walk with a message; occurrences after the failing one keep
         ' their state.
         On Error GoTo ErrorMessage
 
-        For Each PartOcc In Part.Occurrences
+        For Each PartOcc In Assy.Occurrences
             If PartOcc.Subassembly = True Then
                 If Visible Then
                     If VisibleShow Then
@@ -193,10 +193,10 @@ ErrorMessage:
         MsgBox("Unbehandelter Fehler: " + Err.Description)
         On Error Resume Next
     End Function
-    Function SEPartActivSubOcc(Part As Object, Optional Activ As Boolean = True, Optional ActivTrue As Boolean = True)
+    Function SEPartActivSubOcc(Assy As Object, Optional Activ As Boolean = True, Optional ActivTrue As Boolean = True)
         On Error GoTo ErrorMessage
 
-        For Each PartOcc In Part.Occurrences
+        For Each PartOcc In Assy.Occurrences
             If PartOcc.Subassembly = True Then
                 Call SEPartActivSubOcc(PartOcc.OccurrenceDocument, Activ, ActivTrue)
             Else
